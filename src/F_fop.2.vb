@@ -101,7 +101,7 @@ err1:
         On Error GoTo err1
         tmp_t = ""
         ' Empty output from "robocopy /?" is taken to mean robocopy is not available.
-        tmp_t = dos_bat_real_or("robocopy /?", True)
+        tmp_t = F_fop_dos.dos_bat_real("robocopy /?", True)
 
         If tmp_t = "" Then
             robocopy_f = False
