@@ -87,11 +87,11 @@ err1:
     ''' </summary>
     Public Sub tf_make()
         On Error GoTo err1
-        If IO.Directory.Exists("C:\sp_tool\tmp\file_matome\") = True Then
+        If IO.Directory.Exists(t_fn) = True Then
             DeleteDirectory(t_fn)
-            IO.Directory.CreateDirectory("C:\sp_tool\tmp\file_matome\")
+            IO.Directory.CreateDirectory(t_fn)
         Else
-            IO.Directory.CreateDirectory("C:\sp_tool\tmp\file_matome\")
+            IO.Directory.CreateDirectory(t_fn)
         End If
         Exit Sub
 err1:

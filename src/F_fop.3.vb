@@ -320,7 +320,9 @@ ERR1:
             Dim myProcess As System.Diagnostics.Process
 
             p = New System.Diagnostics.ProcessStartInfo()
-            p.FileName = batch_path
+            ' A .bat is run by the command interpreter that ComSpec names, as Windows does.
+            p.FileName = Environment.GetEnvironmentVariable("ComSpec")
+            p.Arguments = "/c " & Chr(&H22) & batch_path & Chr(&H22)
             p.WindowStyle = System.Diagnostics.ProcessWindowStyle.Normal
             myProcess = System.Diagnostics.Process.Start(p)
             ' The script is deleted only after it has finished. cmd.exe reads a batch file line by
@@ -329,7 +331,7 @@ ERR1:
             myProcess.WaitForExit()
             File.Delete(batch_path)
         Else
-            System.Diagnostics.Process.Start(batch_path)
+            System.Diagnostics.Process.Start(Environment.GetEnvironmentVariable("ComSpec"), "/c " & Chr(&H22) & batch_path & Chr(&H22))
         End If
 
 

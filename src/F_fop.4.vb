@@ -238,11 +238,10 @@ ErrEx:
             Exit Sub
         End If
 
-        ' The help text is overwritten on every run and opened with the application associated
-        ' with .txt files.
+        ' The help text is overwritten on every run and opened with notepad.exe.
         tmp_t = Application.StartupPath & "\robocopy_h.txt"
         text_out(tmp_t, dos_dm_t)
-        Diagnostics.Process.Start(tmp_t)
+        Shell("notepad.exe " & Chr(34) & tmp_t & Chr(34), AppWinStyle.NormalFocus)
         Exit Sub
 ErrEx:
         On Error Resume Next
@@ -399,7 +398,7 @@ ErrEx:
 
         tmp_t = Application.StartupPath & "\xcopy_h.txt"
         text_out(tmp_t, dos_dm_t)
-        Diagnostics.Process.Start(tmp_t)
+        Shell("notepad.exe " & Chr(34) & tmp_t & Chr(34), AppWinStyle.NormalFocus)
         Exit Sub
 ErrEx:
         On Error Resume Next
@@ -748,7 +747,7 @@ ErrEx2:
         ' This check comes last, so when gathering into one folder is selected it replaces any
         ' command set above.
         If RB_rootc.Checked = True Then
-            L_rc_cmd_w.Text = "xcopy " & Chr(34) & L_ori_w.Text & "\" & T_wild.Text & Chr(34) & " " & Chr(34) & "C:\sp_tool\tmp\file_matome\" & Chr(34) & " /d /s /e /y"
+            L_rc_cmd_w.Text = "xcopy " & Chr(34) & L_ori_w.Text & "\" & T_wild.Text & Chr(34) & " " & Chr(34) & t_fn & "\" & Chr(34) & " /d /s /e /y"
         End If
         Exit Sub
 ErrEx:

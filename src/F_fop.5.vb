@@ -325,9 +325,7 @@ er:
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If System.IO.Directory.Exists(L_ori_w.Text) = True Then
-            ' Process.Start with a folder path goes through the shell, which opens the folder in
-            ' its default viewer.
-            System.Diagnostics.Process.Start(L_ori_w.Text)
+            Shell("explorer.exe " & Chr(34) & L_ori_w.Text & Chr(34), AppWinStyle.NormalFocus)
         Else
             MsgBox("フォルダがありません。")
         End If
@@ -335,7 +333,7 @@ er:
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         If System.IO.Directory.Exists(L_new_w.Text) = True Then
-            System.Diagnostics.Process.Start(L_new_w.Text)
+            Shell("explorer.exe " & Chr(34) & L_new_w.Text & Chr(34), AppWinStyle.NormalFocus)
         Else
             MsgBox("フォルダがありません。")
         End If

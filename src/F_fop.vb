@@ -66,9 +66,9 @@ Partial Public Class F_fop
     Public get_wc_max, wc_now As Integer
     Public fn_get_end, fn_get_end_o As Boolean
     ''' <summary>
-    ''' A Const is fixed when compiled, so this absolute path cannot be changed at run time.
+    ''' The gathering folder, under the system's temporary folder; fixed once for each form.
     ''' </summary>
-    Public Const t_fn As String = "C:\sp_tool\tmp\file_matome"
+    Public ReadOnly t_fn As String = IO.Path.GetTempPath() & "sp_tool\tmp\file_matome"
     Public samef_f As Boolean
 
     ''' <summary>

@@ -150,7 +150,8 @@ Public Class F_fop_dos
         'プロセス起動情報を設定
         Dim myProcess As System.Diagnostics.Process
         Dim processStartInfo As New System.Diagnostics.ProcessStartInfo()
-        processStartInfo.FileName = batch_path
+        processStartInfo.FileName = System.Environment.GetEnvironmentVariable("ComSpec")
+        processStartInfo.Arguments = "/c " & Chr(34) & batch_path & Chr(34)
         processStartInfo.WindowStyle = _
             System.Diagnostics.ProcessWindowStyle.Normal
 
