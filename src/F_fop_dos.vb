@@ -24,10 +24,10 @@ Public Class F_fop_dos
         process1.StartInfo.CreateNoWindow = tf
 
 
-        '引数に"/c"をつけてコマンドを渡す
+        '引数に"/c"をつけてコマンドを渡す（引用符で囲んで、書かれたままのコマンドを渡す）
         '/w をつけないと結果を読み取れない（最後の結果だけは読み取れる）
 
-        process1.StartInfo.Arguments = "/c " & cmd_t & " /w"
+        process1.StartInfo.Arguments = "/c """ & cmd_t & " /w"""
 
         process1.Start()
 
@@ -84,7 +84,7 @@ Public Class F_fop_dos
         psi.CreateNoWindow = True
 
         '引数に"/c"をつけてコマンドを渡す
-        psi.Arguments = "/c C:\Windows\System32\xcopy /d /Y /C /I C:\tmp\*.* C:\tmp"
+        psi.Arguments = "/c ""C:\Windows\System32\xcopy /d /Y /C /I C:\tmp\*.* C:\tmp"""
 
         'テキストを表示Shellだと色々都合わるいこともある。
         process1 = System.Diagnostics.Process.Start(psi)

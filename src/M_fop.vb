@@ -96,7 +96,8 @@ ERR1:
         On Error GoTo ERR1
         dos_dm_t = ""
         For Each t As String In dos_dm_o
-            Dim psi As New ProcessStartInfo(Environment.GetEnvironmentVariable("ComSpec"), "/c " & t)
+            '引用符で囲んで、書かれたままの行を渡す（末尾の \ が引用符を打ち消さないよう空白を置く）
+            Dim psi As New ProcessStartInfo(Environment.GetEnvironmentVariable("ComSpec"), "/c """ & t & " """)
             psi.UseShellExecute = False
             psi.RedirectStandardOutput = True
             psi.RedirectStandardInput = True

@@ -15,7 +15,8 @@ Module Stub
         Dim line As String = join_args(args)
         If cmd_n = "cmd" Then
             If args.Length = 0 OrElse args(0).ToLower() <> "/c" Then Return 0
-            Return run_cmd(join_args(args.Skip(1).ToArray()))
+            ' cmd /c "line": the quotes are gone, and the one argument is the whole line.
+            Return run_cmd(If(args.Length = 2, args(1), join_args(args.Skip(1).ToArray())))
         End If
         Return run_line(cmd_n & " " & line, Console.In, Console.Out)
     End Function
@@ -29,7 +30,7 @@ Module Stub
     Function run_cmd(ByVal line As String) As Integer
         Dim tk = tokens(line)
         If tk.Count = 0 Then Return 0
-        Dim bat As String = map_path(tk(0).Item1)
+        Dim bat As String = If(File.Exists(map_path(line.Trim())), map_path(line.Trim()), map_path(tk(0).Item1))
         If Not (bat.ToLower().EndsWith(".bat") Or bat.ToLower().EndsWith(".cmd")) Then Return run_line(line, Console.In, Console.Out)
         If Not File.Exists(bat) Then
             Console.Error.WriteLine("'" & tk(0).Item1 & "' is not recognized as an internal or external command.")
