@@ -494,9 +494,9 @@ ERR1:
         Dim fn_new As String
         Dim tmp_fop() As String
         ' This compares the last two segments of L_fnmake.Text. For example, "D:\back\data\data"
-        ' gives "data" and "data" and triggers the warning. At least one backslash is needed, or
-        ' the index becomes -1 and the error handler takes over.
-        tmp_fop = L_fnmake.Text.Split("\"c)
+        ' gives "data" and "data" and triggers the warning. At least one separator (\ or /) is
+        ' needed, or the index becomes -1 and the error handler takes over.
+        tmp_fop = L_fnmake.Text.Split("\"c, "/"c)
         f_ori1 = tmp_fop(UBound(tmp_fop) - 1)
         fn_new = tmp_fop(UBound(tmp_fop))
 
@@ -556,9 +556,9 @@ ERR1:
         Dim tmp_fop() As String
         ' For example, "C:\src\photos" against "E:\bk\photos" matches and raises no prompt.
         ' "C:\src\photos" against "E:\bk" asks for confirmation.
-        tmp_fop = L_ori.Text.Split("\"c)
+        tmp_fop = L_ori.Text.Split("\"c, "/"c)
         f_ori1 = tmp_fop(UBound(tmp_fop))
-        tmp_fop = L_fnmake.Text.Split("\"c)
+        tmp_fop = L_fnmake.Text.Split("\"c, "/"c)
         fn_new = tmp_fop(UBound(tmp_fop))
 
         ' The setting holds "True" once the user has ticked the dialog's checkbox. After that the

@@ -63,6 +63,8 @@ Public Class T_copy
     <Fact>
     Public Sub robocopy_copies_the_source_folder_into_the_target()
         Dim f = open_copy()
+        f.L_ori.Text = src.Replace("\", "/")
+        f.L_new.Text = dst.Replace("\", "/")
         f.CB_sakinewchk.Checked = False
         run_copy(f, "ok")
         Assert.Equal({"フォルダをコピーします。"}, seen)
