@@ -98,6 +98,7 @@ Public MustInherit Class T_base
         Environment.CurrentDirectory = cwd
         IO.File.Delete(fast_rm_path)
         IO.File.Delete(ini_path)
+        IO.File.Delete(Application.StartupPath & "\batch.bat")
         DeleteDirectory(root)
     End Sub
 End Class
