@@ -341,9 +341,9 @@ err1:
         Else
             ' /d copies only files that are newer than the target copy.
             If CB_sakinewchk.Checked = True Then
-                L_rc_cmd.Text = "xcopy " & tmp_moto_saki & " " & TB_allodrx.Text & "/c /r /y /e /h /k /d"
+                L_rc_cmd.Text = "xcopy " & tmp_moto_saki & " /c /r /y /e /h /k /d"
             Else
-                L_rc_cmd.Text = "xcopy " & tmp_moto_saki & " " & TB_allodrx.Text & "/c /r /y /e /h /k"
+                L_rc_cmd.Text = "xcopy " & tmp_moto_saki & " /c /r /y /e /h /k"
             End If
             ' With custom options on, this overrides the command built just above.
             If CB_allodr.Checked = True Then

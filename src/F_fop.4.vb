@@ -674,6 +674,7 @@ ErrEx:
         Dim name, ext, timestamp As String
 
         fn_get_end = False
+        fn_get_end_o = False
         On Error GoTo ErrEx2
         Dim stFiles As String()
         ' ErrEx2 covers only this listing. Any later failure goes to ErrEx, and both paths delete

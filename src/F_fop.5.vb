@@ -295,7 +295,8 @@ er:
     End Sub
     ''' <summary>
     ''' Runs on each timer tick and shows counters set elsewhere. fn_get_end_o latches, so the bar
-    ''' range is set only once, on the first tick after fn_get_end turns True.
+    ''' range is set once per run, on the first tick after fn_get_end turns True. copy_matome clears
+    ''' the latch when a run starts.
     ''' </summary>
     Public Sub fget_show()
         On Error GoTo er

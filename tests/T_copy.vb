@@ -58,6 +58,8 @@ Public Class T_copy
         f.TB_allodrx.Text = "/s /y"
         Assert.Equal("xcopy """ & src & """ """ & dst & """ /s /y", f.L_rc_cmd.Text)
         Assert.True(f.TB_allodrx.Enabled)
+        f.CB_allodr.Checked = False
+        Assert.Equal("xcopy " & q & " /c /r /y /e /h /k /d", f.L_rc_cmd.Text)
     End Sub
 
     <Fact>

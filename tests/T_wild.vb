@@ -87,6 +87,18 @@ Public Class T_wild
         Assert.NotEqual("old", IO.File.ReadAllText(dst & "\a.txt"))
         Assert.Equal(2, f.ProgressBar1.Maximum)
         Assert.False(IO.Directory.Exists(f.t_fn))
+        ' A second gather in the same window, of more files, sets the bar and counter anew.
+        IO.Directory.CreateDirectory(root & "\src2")
+        f.L_ori_w.Text = root & "\src2"
+        For i = 1 To 5
+            IO.File.WriteAllText(f.L_ori_w.Text & "\c" & i & ".txt", "c")
+        Next
+        seen.Clear()
+        answer("ok", "ok", "ok")
+        raise(f.B_rb_w, "OnClick", EventArgs.Empty)
+        Assert.True(wait_for(Function() seen.Count = 3 And f.L_tg_w.Text = "5 / 5"))
+        Assert.Equal(4, f.ProgressBar1.Maximum)
+        Assert.Equal(4, f.ProgressBar1.Value)
     End Sub
 
     <Fact>
