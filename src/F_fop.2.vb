@@ -350,6 +350,7 @@ err1:
                 L_rc_cmd.Text = "xcopy " & tmp_moto_saki & " " & TB_allodrx.Text
             End If
             B_rb.Text = "コピー開始"
+            B_rb.ForeColor = Color.Black
         End If
 
         If RB_dm2.Checked = True Then

@@ -143,6 +143,8 @@ ERR1:
         ' The text is pasted into Notepad through the clipboard, so whatever was on the clipboard
         ' before is replaced. Errors are ignored, so a failed paste shows nothing.
         PID = Shell("notepad.exe", AppWinStyle.NormalFocus)
+        ' Notepad's window must exist before it can be activated and take the paste.
+        Process.GetProcessById(PID).WaitForInputIdle()
         AppActivate(PID)
         Clipboard.SetDataObject(t_txt, True)
         SendKeys.Send("^V")
@@ -298,8 +300,9 @@ ERR1:
         On Error GoTo ERR1
         ' False overwrites any earlier script instead of appending to it. Shift_JIS is used
         ' because cmd.exe reads the script in the console code page, so non-ASCII paths must be in
-        ' that encoding to match.
-        Dim sr As New System.IO.StreamWriter(batch_path, False, System.Text.Encoding.GetEncoding("shift_jis"))
+        ' that encoding to match. A character outside it raises an error instead of becoming "?",
+        ' which del would take as a wildcard.
+        Dim sr As New System.IO.StreamWriter(batch_path, False, System.Text.Encoding.GetEncoding("shift_jis", System.Text.EncoderFallback.ExceptionFallback, System.Text.DecoderFallback.ExceptionFallback))
         Dim tmp_line As String
         For Each tmp_line In batch_t
             sr.WriteLine(tmp_line)
@@ -310,6 +313,10 @@ ERR1:
 ERR1:
         On Error Resume Next
         Debug.Print("Error! batch_make")
+        ' The script is removed, so batch_exe runs neither a part of it nor one left by an earlier run.
+        sr.Close()
+        File.Delete(batch_path)
+        MsgBox("エラーしました。")
     End Sub
     Public Sub batch_exe(ByVal waite_f As Boolean)
         On Error GoTo ERR1
@@ -329,6 +336,7 @@ ERR1:
             ' line while running it. In the no-wait branch the file is left in place for that
             ' reason.
             myProcess.WaitForExit()
+            myProcess.Close()
             File.Delete(batch_path)
         Else
             System.Diagnostics.Process.Start(Environment.GetEnvironmentVariable("ComSpec"), "/c " & Chr(&H22) & batch_path & Chr(&H22))

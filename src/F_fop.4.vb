@@ -126,7 +126,7 @@ ErrEx:
         If CB_waited_c.Checked = True Then al.Add("pause")
 
         '出力先ファイル指定
-        sr = New StreamWriter(batch_path, False, Encoding.GetEncoding("shift_jis"))
+        sr = New StreamWriter(batch_path, False, Encoding.GetEncoding("shift_jis", EncoderFallback.ExceptionFallback, DecoderFallback.ExceptionFallback))
         For Each t In al
             sr.WriteLine(t)
         Next
@@ -136,6 +136,11 @@ ErrEx:
 ErrEx:
         On Error Resume Next
         Debug.Print("Error! batch_make_fop")
+        ' A path outside Shift_JIS or a failed write leaves no script, neither a part of this one
+        ' nor one left by an earlier run.
+        sr.Close()
+        File.Delete(batch_path)
+        MsgBox("エラーしました。")
 
     End Sub
 
@@ -154,7 +159,7 @@ ErrEx:
         If CB_waited_c_w.Checked = True Then al.Add("pause")
 
         '出力先ファイル指定
-        sr = New StreamWriter(batch_path, False, Encoding.GetEncoding("shift_jis"))
+        sr = New StreamWriter(batch_path, False, Encoding.GetEncoding("shift_jis", EncoderFallback.ExceptionFallback, DecoderFallback.ExceptionFallback))
         For Each t In al
             sr.WriteLine(t)
         Next
@@ -164,6 +169,11 @@ ErrEx:
 ErrEx:
         On Error Resume Next
         Debug.Print("Error! batch_make_fop_w")
+        ' A path outside Shift_JIS or a failed write leaves no script, neither a part of this one
+        ' nor one left by an earlier run.
+        sr.Close()
+        File.Delete(batch_path)
+        MsgBox("エラーしました。")
 
     End Sub
 
@@ -178,6 +188,7 @@ ErrEx:
         ' The batch file must stay in place until cmd has finished reading it, so deletion waits
         ' for the process to exit.
         result.WaitForExit()
+        result.Close()
         File.Delete(batch_path)
         Exit Sub
 ErrEx:
@@ -657,9 +668,9 @@ ErrEx:
                 batch_make_fop_w(Rtext)
                 CreateObject("WScript.Shell").Run(batch_path, 1, True)
                 File.Delete(batch_path)
-            End If
 kan:
-            MsgBox("コピー完了")
+                MsgBox("コピー完了")
+            End If
         End If
         fget_show()
 
@@ -702,12 +713,15 @@ ErrEx:
             ' example, report.txt becomes report_<stamp>.txt.
             If (File.Exists(anotherNameExist) And samef_f = False) Then
 
-                ' The millisecond count is appended to the format string as literal digits without
-                ' padding. The stamp is 14 digits followed by 1 to 3 more, so 5 ms and 50 ms give
-                ' names of different lengths.
-                timestamp = DateTime.Now.ToString("yyyyMMddHHmmss" & DateTime.Now.Millisecond)   'ファイル上書きが起きないよう補足情報としてミリ秒まで取得
                 name = GetFileNameWithoutExtension(stFiles(i))
                 ext = GetExtension(stFiles(i))
+                ' The millisecond count is appended to the format string as literal digits without
+                ' padding. The stamp is 14 digits followed by 1 to 3 more, so 5 ms and 50 ms give
+                ' names of different lengths. A stamped name already taken, by a same-named file
+                ' copied in the same millisecond, is stamped again until it is free.
+                Do
+                    timestamp = DateTime.Now.ToString("yyyyMMddHHmmss" & DateTime.Now.Millisecond)   'ファイル上書きが起きないよう補足情報としてミリ秒まで取得
+                Loop While File.Exists(L_new_w.Text & "\" & name & "_" & timestamp & ext)
 
                 File.Copy(stFiles(i), L_new_w.Text & "\" & name & "_" & timestamp & ext, True)
             Else

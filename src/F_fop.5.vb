@@ -262,10 +262,13 @@ er:
                 Dim dirs As String() = Directory.GetDirectories(path)
                 'カレントディレクトリのフォルダを取得
                 Dim dir As String
-                ' An exception anywhere in a child's subtree, including a failed Delete, is caught
-                ' here and ends this loop, so the remaining entries in dirs are not visited.
+                ' A child that cannot be deleted is passed over, and the remaining entries in dirs
+                ' are still visited.
                 For Each dir In dirs
-                    search_nulld(dir)
+                    Try
+                        search_nulld(dir)
+                    Catch
+                    End Try
                 Next dir
             Catch e As Exception
                 'Exceptionが発生したときの処理

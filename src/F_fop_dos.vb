@@ -46,13 +46,14 @@ Public Class F_fop_dos
     End Function
     ''' <summary>
     ''' aws 1 to 6 choose the window style, with 2 and 6 alike and 4 and 5 alike. Any other value
-    ''' leaves ret at 0. tout is in milliseconds, so Button1's 10 waits at most 10 ms.
+    ''' leaves ret at -1 and shows the error. Shell returns 0 when a wait ends in time, and the
+    ''' process ID otherwise. tout is in milliseconds, so Button1's 10 waits at most 10 ms.
     ''' </summary>
     Public Function dos_bat_exe(ByVal cmd_t As String, ByVal aws As Integer, ByVal tf As Boolean, ByVal tout As Integer)
         Dim cont_t
         ' The quotes keep a path with spaces together as one argument to cmd.
         cont_t = "cmd.exe /c " & """" & cmd_t & """"
-        Dim ret As Integer
+        Dim ret As Integer = -1
         Select Case aws
             Case 1 : ret = Shell(cont_t, AppWinStyle.Hide, tf, tout)
             Case 2 : ret = Shell(cont_t, AppWinStyle.NormalFocus, tf, tout)
@@ -62,7 +63,7 @@ Public Class F_fop_dos
             Case 6 : ret = Shell(cont_t, AppWinStyle.NormalFocus, tf, tout)
         End Select
 
-        If ret = 0 Then MsgBox("エラーしました。")
+        If ret = -1 Then MsgBox("エラーしました。")
     End Function
 
 
@@ -99,6 +100,7 @@ Public Class F_fop_dos
         'WaitForExitはReadToEndの後である必要がある
         '(親プロセス、子プロセスでブロック防止のため)
         process1.WaitForExit()
+        process1.Close()
 
     End Sub
 
@@ -160,6 +162,7 @@ Public Class F_fop_dos
 
         'プロセスの終了を待機する場合
         myProcess.WaitForExit()
+        myProcess.Close()
 
         '使用したバッチファイルは削除する
         System.IO.File.Delete(batch_path)

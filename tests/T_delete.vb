@@ -57,6 +57,22 @@ Public Class T_delete
     End Sub
 
     <Fact>
+    Public Sub delete_of_a_path_outside_shift_jis_runs_nothing_and_says_so()
+        Dim dir As String = tree("d")
+        IO.File.WriteAllText(dir & "\café.txt", "x")
+        IO.File.WriteAllText(dir & "\cafe.txt", "x")
+        Dim f = open_fop()
+        f.RB_dm1.Checked = True
+        f.CB_waite.Checked = True
+        drop(f.ListBox1, dir & "\café.txt")
+        answer("ok", "ok")
+        raise(f.Button2, "OnClick", EventArgs.Empty)
+        Assert.Equal("エラーしました。", seen(1))
+        Assert.True(IO.File.Exists(dir & "\café.txt") And IO.File.Exists(dir & "\cafe.txt"))
+        Assert.False(IO.File.Exists(f.batch_path))
+    End Sub
+
+    <Fact>
     Public Sub delete_cancelled_leaves_the_files()
         Dim dir As String = tree("d")
         Dim f = open_fop()

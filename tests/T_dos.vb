@@ -16,8 +16,17 @@ Public Class T_dos
         Dim made As String = "/tmp/evre_made_by_test_bat"
         IO.File.WriteAllText("/tmp/test.bat", "md C:\tmp\evre_made_by_test_bat" & vbCrLf)
         Try
-            open_dos().Button1.PerformClick()
+            Dim f = open_dos()
+            f.Button1.PerformClick()
             Assert.True(wait_for(Function() IO.Directory.Exists(made)))
+            ' A run that ends within the wait is no error; an unknown window style is one.
+            IO.Directory.Delete(made)
+            f.dos_bat_exe("C:\tmp\test.bat", 2, True, 30000)
+            Assert.True(IO.Directory.Exists(made))
+            Assert.Empty(seen)
+            answer("ok")
+            f.dos_bat_exe("C:\tmp\test.bat", 0, True, 10)
+            Assert.Equal({"エラーしました。"}, seen)
         Finally
             IO.File.Delete("/tmp/test.bat")
             IO.Directory.Delete(made)

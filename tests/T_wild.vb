@@ -105,11 +105,18 @@ Public Class T_wild
     Public Sub gathering_saves_same_names_under_a_time_stamp()
         Dim f = open_wild(Function(x) x.RB_rootc)
         IO.File.WriteAllText(dst & "\a.txt", "old")
+        For n As Integer = 1 To 9
+            IO.Directory.CreateDirectory(src & "\s" & n)
+            IO.File.WriteAllText(src & "\s" & n & "\a.txt", "a" & n)
+        Next
         answer("ok", "cancel", "ok")
         raise(f.B_rb_w, "OnClick", EventArgs.Empty)
         Assert.True(wait_for(Function() seen.Count = 3))
         Assert.Equal("old", IO.File.ReadAllText(dst & "\a.txt"))
-        Assert.Matches("^a_\d{15,17}\.txt$", IO.Path.GetFileName(Assert.Single(IO.Directory.GetFiles(dst, "a_*"))))
+        ' Ten a.txt copied within a few milliseconds keep ten stamped names of their own.
+        Dim stamped As String() = IO.Directory.GetFiles(dst, "a_*")
+        Assert.Equal(10, stamped.Length)
+        Assert.All(stamped, Sub(p) Assert.Matches("^a_\d{15,17}\.txt$", IO.Path.GetFileName(p)))
         Assert.True(IO.File.Exists(dst & "\b.txt"))
     End Sub
 
