@@ -658,7 +658,7 @@ ERR1:
         Debug.Print("Error! TB_allodr_TextChanged")
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_move.CheckedChanged
+    Private Sub CB_move_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_move.CheckedChanged
         On Error GoTo ERR1
         ini_ex()
         puti("CB_move", CB_move.Checked)
@@ -672,7 +672,7 @@ ERR1:
         Exit Sub
 ERR1:
         On Error Resume Next
-        Debug.Print("Error! CheckBox1_CheckedChanged")
+        Debug.Print("Error! CB_move_CheckedChanged")
     End Sub
 
     Private Sub CB_np_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CB_np.CheckedChanged

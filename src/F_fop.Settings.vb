@@ -35,7 +35,7 @@ err1:
     ''' Any error jumps to err1, skips every later step and is only written to debug output. fast_rm
     ''' must be set before ini_ex_ini restores RB_dm2 and before Shown hides it.
     ''' </summary>
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub F_fop_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         On Error GoTo err1
         tf_make()
         TabControl1.DrawMode = TabDrawMode.OwnerDrawFixed
@@ -78,7 +78,7 @@ err1:
         Exit Sub
 err1:
         On Error Resume Next
-        Debug.Print("Error! Form1_Load")
+        Debug.Print("Error! F_fop_Load")
     End Sub
 
     ''' <summary>
