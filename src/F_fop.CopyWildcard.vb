@@ -52,7 +52,6 @@ ErrEx:
         If CB_allodr.Checked = False Then
             Exit Function
         End If
-        Dim etmp As String()
 
 
         If RB_robocopy.Checked = True Then
@@ -61,12 +60,7 @@ ErrEx:
 
             If InStr(tmp_t, "robocopy") > 0 Or InStr(TB_allodr.Text, "\") > 0 Then
 
-                etmp = {"robocopyのパラメータが異常です。",
-                    Environment.NewLine,
-                    "パラメータ指定に、robocopyの文字、フォルダパスは指定出来ません。",
-                    Environment.NewLine,
-                    "純粋にパラメータのみ、スペースで区切って下さい。"}
-                tmp_t = String.Concat(etmp)
+                tmp_t = "robocopyのパラメータが異常です。" & Environment.NewLine & "パラメータ指定に、robocopyの文字、フォルダパスは指定出来ません。" & Environment.NewLine & "純粋にパラメータのみ、スペースで区切って下さい。"
                 Emsg_t = tmp_t
                 Eb_num = 1
                 Exact_msgbox()
@@ -77,12 +71,7 @@ ErrEx:
             tmp_t = TB_allodrx.Text.ToLower
 
             If InStr(tmp_t, "xcopy") > 0 Or InStr(TB_allodrx.Text, "\") > 0 Then
-                etmp = {"xcopyのパラメータが異常です。",
-                Environment.NewLine,
-                "パラメータ指定に、xcopyの文字、フォルダパスは指定出来ません。",
-                Environment.NewLine,
-                "純粋にパラメータのみ、スペースで区切って下さい。"}
-                tmp_t = String.Concat(etmp)
+                tmp_t = "xcopyのパラメータが異常です。" & Environment.NewLine & "パラメータ指定に、xcopyの文字、フォルダパスは指定出来ません。" & Environment.NewLine & "純粋にパラメータのみ、スペースで区切って下さい。"
                 Emsg_t = tmp_t
                 Eb_num = 1
                 Exact_msgbox()

@@ -19,7 +19,7 @@ Partial Public Class F_fop
             Call Shell(Application.StartupPath & "\fast_rm.exe " & Chr(&H22) & folder_n & Chr(&H22), AppWinStyle.NormalFocus, True)
         Else
 
-            Dim result As Object = Shell(Application.StartupPath & "\fast_rm.exe " & Chr(&H22) & folder_n & Chr(&H22), AppWinStyle.NormalFocus, False)
+            Shell(Application.StartupPath & "\fast_rm.exe " & Chr(&H22) & folder_n & Chr(&H22), AppWinStyle.NormalFocus, False)
         End If
         Exit Sub
 ERR1:
@@ -190,9 +190,9 @@ ERR1:
             If IO.Directory.Exists(ListBox1.Items(n)) Then
                 ' A single % in a batch file starts variable expansion, so each % in the path is
                 ' doubled to stay literal. The quotes keep paths with spaces as one argument.
-                batch_t.Add("rd  /s /q " & Chr(&H22) & Replace(CStr(ListBox1.Items(n)), "%", "%%") & Chr(&H22))
+                batch_t.Add("rd  /s /q " & Chr(&H22) & Replace(ListBox1.Items(n), "%", "%%") & Chr(&H22))
             Else
-                batch_t.Add("del " & Chr(&H22) & Replace(CStr(ListBox1.Items(n)), "%", "%%") & Chr(&H22))
+                batch_t.Add("del " & Chr(&H22) & Replace(ListBox1.Items(n), "%", "%%") & Chr(&H22))
             End If
             ' Selecting the item as its command is queued shows how far the loop has got.
             ListBox1.SelectedIndex = n
@@ -216,7 +216,7 @@ ERR1:
         End If
         Dim n As Integer
         For n = 0 To ListBox1.Items.Count - 1
-            batch_t.Add("del " & Chr(&H22) & Replace(CStr(ListBox1.Items(n)), "%", "%%") & Chr(&H22))
+            batch_t.Add("del " & Chr(&H22) & Replace(ListBox1.Items(n), "%", "%%") & Chr(&H22))
             ListBox1.SelectedIndex = n
         Next
         If CB_waited.Checked Then
@@ -236,7 +236,7 @@ ERR1:
         End If
         Dim n As Integer
         For n = 0 To ListBox1.Items.Count - 1
-            batch_t.Add("rd  /s /q " & Chr(&H22) & Replace(CStr(ListBox1.Items(n)), "%", "%%") & Chr(&H22))
+            batch_t.Add("rd  /s /q " & Chr(&H22) & Replace(ListBox1.Items(n), "%", "%%") & Chr(&H22))
             ListBox1.SelectedIndex = n
         Next
         If CB_waited.Checked Then
