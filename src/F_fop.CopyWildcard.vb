@@ -109,7 +109,7 @@ ErrEx:
 
         ' md gets a relative path, so the folder is created in the directory the batch starts in.
         ' It is skipped when CB_fnmake is checked.
-        If CB_fnmake.Checked = False Then al.Add("md " & Chr(34) & tmp_t & Chr(34))
+        If CB_fnmake.Checked = False Then al.Add("md " & ControlChars.Quote & tmp_t & ControlChars.Quote)
         al.Add(batch_te)
 
         If CB_waited_c.Checked = True Then al.Add("pause")
@@ -241,7 +241,7 @@ ErrEx:
         ' The help text is overwritten on every run and opened with notepad.exe.
         tmp_t = Application.StartupPath & "\robocopy_h.txt"
         text_out(tmp_t, dos_dm_t)
-        Shell("notepad.exe " & Chr(34) & tmp_t & Chr(34), AppWinStyle.NormalFocus)
+        Shell("notepad.exe " & ControlChars.Quote & tmp_t & ControlChars.Quote, AppWinStyle.NormalFocus)
         Exit Sub
 ErrEx:
         On Error Resume Next
@@ -398,7 +398,7 @@ ErrEx:
 
         tmp_t = Application.StartupPath & "\xcopy_h.txt"
         text_out(tmp_t, dos_dm_t)
-        Shell("notepad.exe " & Chr(34) & tmp_t & Chr(34), AppWinStyle.NormalFocus)
+        Shell("notepad.exe " & ControlChars.Quote & tmp_t & ControlChars.Quote, AppWinStyle.NormalFocus)
         Exit Sub
 ErrEx:
         On Error Resume Next
@@ -589,10 +589,10 @@ ErrEx:
 
         'root直下にコピー
         If RB_rootc.Checked = True Then
-            If MsgBox("ファイルをコピーします" & Chr(13) & Chr(10) & "★コピー先にフォルダは作成しません。★" & Chr(13) & Chr(10) & "★全て同一フォルダにコピーします。★" & Chr(13) & Chr(10) & "元と同じフォルダを作成する場合は、robocopy or xcopy を選択して下さい。", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "確認") = MsgBoxResult.Cancel Then
+            If MsgBox("ファイルをコピーします" & ControlChars.CrLf & "★コピー先にフォルダは作成しません。★" & ControlChars.CrLf & "★全て同一フォルダにコピーします。★" & ControlChars.CrLf & "元と同じフォルダを作成する場合は、robocopy or xcopy を選択して下さい。", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "確認") = MsgBoxResult.Cancel Then
                 Exit Sub
             End If
-            If MsgBox("★同一ファイル名の上書き　選択★" & Chr(13) & Chr(10) & "同一ファイル名は上書きしますか？" & Chr(13) & Chr(10) & "【キャンセル】を選択すると" & Chr(13) & Chr(10) & "自動で別名をつけて保存します", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "確認") = MsgBoxResult.Cancel Then
+            If MsgBox("★同一ファイル名の上書き　選択★" & ControlChars.CrLf & "同一ファイル名は上書きしますか？" & ControlChars.CrLf & "【キャンセル】を選択すると" & ControlChars.CrLf & "自動で別名をつけて保存します", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "確認") = MsgBoxResult.Cancel Then
                 samef_f = False
             Else
                 ' OK means overwrite files with the same name. Cancel makes copy_matome add a
@@ -605,9 +605,9 @@ ErrEx:
 
 
             batch_make_fop_w(L_rc_cmd_w.Text)
-            ' Window style 1 is a normal window, and True waits for the batch to finish. The batch
+            ' A normal window is shown, and True waits for the batch to finish. The batch
             ' file can therefore be deleted on the next line.
-            CreateObject("WScript.Shell").Run(batch_path, 1, True)
+            CreateObject("WScript.Shell").Run(batch_path, AppWinStyle.NormalFocus, True)
             File.Delete(batch_path)
 
             ' The gathering runs on a worker thread, so this handler returns and fget_show runs
@@ -635,12 +635,12 @@ ErrEx:
             If cm_chk_w() = True Then
 
                 ini_ex()
-                If MsgBox("フォルダをコピーします。" & Chr(13) & Chr(10) & "★コピー先に元と同じフォルダを作成します。★" & Chr(13) & Chr(10) & "フォルダを作成しない場合は、ファイルまとめ" & Chr(13) & Chr(10) & "を選択して下さい。", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "確認") = MsgBoxResult.Cancel Then
+                If MsgBox("フォルダをコピーします。" & ControlChars.CrLf & "★コピー先に元と同じフォルダを作成します。★" & ControlChars.CrLf & "フォルダを作成しない場合は、ファイルまとめ" & ControlChars.CrLf & "を選択して下さい。", MsgBoxStyle.OkCancel Or MsgBoxStyle.Question Or MsgBoxStyle.DefaultButton2, "確認") = MsgBoxResult.Cancel Then
                     Exit Sub
                 End If
 
                 batch_make_fop_w(L_rc_cmd_w.Text)
-                CreateObject("WScript.Shell").Run(batch_path, 1, True)
+                CreateObject("WScript.Shell").Run(batch_path, AppWinStyle.NormalFocus, True)
                 File.Delete(batch_path)
 
 
@@ -653,9 +653,9 @@ ErrEx:
                 ' before D:\t\a, so leaves are tried first. rd without /s fails on a folder that
                 ' still has content, so only empty folders are removed. %% is doubled because the
                 ' line runs inside a batch file, and ^ escapes the pipe inside the for command.
-                Rtext = "for /f " & Chr(34) & "delims=" & Chr(34) & " %%d in ('dir " & Chr(34) & L_new_w.Text & Chr(34) & " /ad /b /s ^| sort /r') do rd " & Chr(34) & "%%d" & Chr(34)
+                Rtext = "for /f " & ControlChars.Quote & "delims=" & ControlChars.Quote & " %%d in ('dir " & ControlChars.Quote & L_new_w.Text & ControlChars.Quote & " /ad /b /s ^| sort /r') do rd " & ControlChars.Quote & "%%d" & ControlChars.Quote
                 batch_make_fop_w(Rtext)
-                CreateObject("WScript.Shell").Run(batch_path, 1, True)
+                CreateObject("WScript.Shell").Run(batch_path, AppWinStyle.NormalFocus, True)
                 File.Delete(batch_path)
 kan:
                 MsgBox("コピー完了")
@@ -739,19 +739,19 @@ ErrEx2:
             ' robocopy takes source, target and file pattern as separate arguments. /xo skips
             ' files older than the target copy, /s /e include subfolders, and /np hides the
             ' percentage output.
-            L_rc_cmd_w.Text = "robocopy " & Chr(34) & L_ori_w.Text & Chr(34) & " " & Chr(34) & L_new_w.Text & Chr(34) & " " & T_wild.Text & " /xo /s /e /np"
+            L_rc_cmd_w.Text = "robocopy " & ControlChars.Quote & L_ori_w.Text & ControlChars.Quote & " " & ControlChars.Quote & L_new_w.Text & ControlChars.Quote & " " & T_wild.Text & " /xo /s /e /np"
         End If
         If RB_xcopy_w.Checked = True Then
             ' The pattern is joined onto the source path. The trailing backslash on the target
             ' makes xcopy treat it as a folder instead of asking whether it is a file. /d copies
             ' only newer files, /s /e include subfolders even when empty, and /y skips overwrite
             ' prompts.
-            L_rc_cmd_w.Text = "xcopy " & Chr(34) & L_ori_w.Text & "\" & T_wild.Text & Chr(34) & " " & Chr(34) & L_new_w.Text & "\" & Chr(34) & " /d /s /e /y"
+            L_rc_cmd_w.Text = "xcopy " & ControlChars.Quote & L_ori_w.Text & "\" & T_wild.Text & ControlChars.Quote & " " & ControlChars.Quote & L_new_w.Text & "\" & ControlChars.Quote & " /d /s /e /y"
         End If
         ' This check comes last, so when gathering into one folder is selected it replaces any
         ' command set above.
         If RB_rootc.Checked = True Then
-            L_rc_cmd_w.Text = "xcopy " & Chr(34) & L_ori_w.Text & "\" & T_wild.Text & Chr(34) & " " & Chr(34) & t_fn & "\" & Chr(34) & " /d /s /e /y"
+            L_rc_cmd_w.Text = "xcopy " & ControlChars.Quote & L_ori_w.Text & "\" & T_wild.Text & ControlChars.Quote & " " & ControlChars.Quote & t_fn & "\" & ControlChars.Quote & " /d /s /e /y"
         End If
         Exit Sub
 ErrEx:

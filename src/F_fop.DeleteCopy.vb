@@ -16,10 +16,10 @@ Partial Public Class F_fop
         If waite_f Then
             ' Shell with Wait True blocks the UI until fast_rm.exe exits. The other branch returns
             ' at once with the process ID.
-            Call Shell(Application.StartupPath & "\fast_rm.exe " & Chr(&H22) & folder_n & Chr(&H22), AppWinStyle.NormalFocus, True)
+            Call Shell(Application.StartupPath & "\fast_rm.exe " & ControlChars.Quote & folder_n & ControlChars.Quote, AppWinStyle.NormalFocus, True)
         Else
 
-            Shell(Application.StartupPath & "\fast_rm.exe " & Chr(&H22) & folder_n & Chr(&H22), AppWinStyle.NormalFocus, False)
+            Shell(Application.StartupPath & "\fast_rm.exe " & ControlChars.Quote & folder_n & ControlChars.Quote, AppWinStyle.NormalFocus, False)
         End If
         Exit Sub
 ERR1:
@@ -190,9 +190,9 @@ ERR1:
             If IO.Directory.Exists(ListBox1.Items(n)) Then
                 ' A single % in a batch file starts variable expansion, so each % in the path is
                 ' doubled to stay literal. The quotes keep paths with spaces as one argument.
-                batch_t.Add("rd  /s /q " & Chr(&H22) & Replace(ListBox1.Items(n), "%", "%%") & Chr(&H22))
+                batch_t.Add("rd  /s /q " & ControlChars.Quote & Replace(ListBox1.Items(n), "%", "%%") & ControlChars.Quote)
             Else
-                batch_t.Add("del " & Chr(&H22) & Replace(ListBox1.Items(n), "%", "%%") & Chr(&H22))
+                batch_t.Add("del " & ControlChars.Quote & Replace(ListBox1.Items(n), "%", "%%") & ControlChars.Quote)
             End If
             ' Selecting the item as its command is queued shows how far the loop has got.
             ListBox1.SelectedIndex = n
@@ -216,7 +216,7 @@ ERR1:
         End If
         Dim n As Integer
         For n = 0 To ListBox1.Items.Count - 1
-            batch_t.Add("del " & Chr(&H22) & Replace(ListBox1.Items(n), "%", "%%") & Chr(&H22))
+            batch_t.Add("del " & ControlChars.Quote & Replace(ListBox1.Items(n), "%", "%%") & ControlChars.Quote)
             ListBox1.SelectedIndex = n
         Next
         If CB_waited.Checked Then
@@ -236,7 +236,7 @@ ERR1:
         End If
         Dim n As Integer
         For n = 0 To ListBox1.Items.Count - 1
-            batch_t.Add("rd  /s /q " & Chr(&H22) & Replace(ListBox1.Items(n), "%", "%%") & Chr(&H22))
+            batch_t.Add("rd  /s /q " & ControlChars.Quote & Replace(ListBox1.Items(n), "%", "%%") & ControlChars.Quote)
             ListBox1.SelectedIndex = n
         Next
         If CB_waited.Checked Then
@@ -329,7 +329,7 @@ ERR1:
             p = New System.Diagnostics.ProcessStartInfo()
             ' A .bat is run by the command interpreter that ComSpec names, as Windows does.
             p.FileName = Environment.GetEnvironmentVariable("ComSpec")
-            p.Arguments = "/c " & Chr(&H22) & batch_path & Chr(&H22)
+            p.Arguments = "/c " & ControlChars.Quote & batch_path & ControlChars.Quote
             p.WindowStyle = System.Diagnostics.ProcessWindowStyle.Normal
             myProcess = System.Diagnostics.Process.Start(p)
             ' The script is deleted only after it has finished. cmd.exe reads a batch file line by
@@ -339,7 +339,7 @@ ERR1:
             myProcess.Close()
             File.Delete(batch_path)
         Else
-            System.Diagnostics.Process.Start(Environment.GetEnvironmentVariable("ComSpec"), "/c " & Chr(&H22) & batch_path & Chr(&H22))
+            System.Diagnostics.Process.Start(Environment.GetEnvironmentVariable("ComSpec"), "/c " & ControlChars.Quote & batch_path & ControlChars.Quote)
         End If
 
 

@@ -329,7 +329,7 @@ er:
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If System.IO.Directory.Exists(L_ori_w.Text) = True Then
-            Shell("explorer.exe " & Chr(34) & L_ori_w.Text & Chr(34), AppWinStyle.NormalFocus)
+            Shell("explorer.exe " & ControlChars.Quote & L_ori_w.Text & ControlChars.Quote, AppWinStyle.NormalFocus)
         Else
             MsgBox("フォルダがありません。")
         End If
@@ -337,7 +337,7 @@ er:
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         If System.IO.Directory.Exists(L_new_w.Text) = True Then
-            Shell("explorer.exe " & Chr(34) & L_new_w.Text & Chr(34), AppWinStyle.NormalFocus)
+            Shell("explorer.exe " & ControlChars.Quote & L_new_w.Text & ControlChars.Quote, AppWinStyle.NormalFocus)
         Else
             MsgBox("フォルダがありません。")
         End If

@@ -153,7 +153,7 @@ Public Class F_fop_dos
         Dim myProcess As System.Diagnostics.Process
         Dim processStartInfo As New System.Diagnostics.ProcessStartInfo()
         processStartInfo.FileName = System.Environment.GetEnvironmentVariable("ComSpec")
-        processStartInfo.Arguments = "/c " & Chr(34) & batch_path & Chr(34)
+        processStartInfo.Arguments = "/c " & ControlChars.Quote & batch_path & ControlChars.Quote
         processStartInfo.WindowStyle = _
             System.Diagnostics.ProcessWindowStyle.Normal
 
