@@ -120,7 +120,6 @@ ErrEx:
             sr.WriteLine(t)
         Next
         sr.Close()
-        sr.Close()
         Exit Sub
 ErrEx:
         On Error Resume Next
@@ -152,7 +151,6 @@ ErrEx:
         For Each t In al
             sr.WriteLine(t)
         Next
-        sr.Close()
         sr.Close()
         Exit Sub
 ErrEx:

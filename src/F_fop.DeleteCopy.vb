@@ -308,7 +308,6 @@ ERR1:
             sr.WriteLine(tmp_line)
         Next
         sr.Close()
-        sr.Close()
         Exit Sub
 ERR1:
         On Error Resume Next
@@ -432,8 +431,6 @@ ERR1:
         On Error GoTo ERR1
         ini_ex()
         puti("CB_allodr", CB_allodr.Checked)
-        If CB_allodr.Checked Then
-        End If
         Exit Sub
 ERR1:
         On Error Resume Next

@@ -22,10 +22,6 @@ Partial Public Class F_fop
             Case Else
                 TabControl1.SelectedTab = TabPage1
         End Select
-        If idx_num = "0" Or idx_num = "" Then
-        End If
-        If idx_num = "0" Or idx_num = "" Then
-        End If
         Exit Sub
 err1:
         On Error Resume Next

@@ -145,7 +145,6 @@ Public Class F_fop_dos
 
         'ファイルを閉じる
         sw.Close()
-        sw.Close()
     End Sub
 
     Public Sub batch_exe()
